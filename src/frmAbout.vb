@@ -22,7 +22,12 @@ Public Class frmAbout
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         ' The address repeats the designer text of LinkLabel1, so change both together.
-        Process.Start("http://www.replaytool.example/")
+        Try
+            Process.Start("http://www.replaytool.example/")
+        Catch ex As System.ComponentModel.Win32Exception
+            ' Mono's shell start hands no web address on: xdg-open gives it to the browser.
+            Process.Start("xdg-open", "http://www.replaytool.example/")
+        End Try
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -186,7 +186,8 @@ Public Class frmMain
             ' matching .jpg, the placeholder image is shown.
             If System.IO.Directory.Exists(Application.StartupPath & "\maps\") Then
                 If System.IO.File.Exists(Application.StartupPath & "\maps\" & replay.MapName & ".jpg") Then
-                    imgMap.Image = New System.Drawing.Bitmap(Application.StartupPath & "\maps\" & replay.MapName & ".jpg")
+                    ' Read through a stream: Mono's Bitmap(path) does not map "\" in paths.
+                    imgMap.Image = New System.Drawing.Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(Application.StartupPath & "\maps\" & replay.MapName & ".jpg")))
                 Else
                     imgMap.Image = Me.imgtmp.Image
                 End If
@@ -201,6 +202,8 @@ Public Class frmMain
 
 #Region " FilesAndFolders Manager "
     Private Sub LoadFilesAndFolders(ByVal path As String)
+        ' Paths are split at "\" below. Mono joins paths with "/", so its separators become "\".
+        path = path.Replace("/", "\")
         Me.lstManager.Items.Clear()
         ' The path is recorded and the list cleared even when the folder is missing, so Update
         ' retries the same path.
@@ -217,6 +220,7 @@ Public Class frmMain
         ' The count keeps running from folders into files, so every item gets a distinct index
         ' prefix.
         For Each folder In System.IO.Directory.GetDirectories(path)
+            folder = folder.Replace("\/", "\").Replace("/", "\")
             Dim item As New ListViewItem
             ' Removing the parent path and then every "\" leaves only the entry name, whether or
             ' not path ends in "\".
@@ -238,6 +242,7 @@ Public Class frmMain
         Dim filecount As Integer = 0
         Dim file As String
         For Each file In System.IO.Directory.GetFiles(path, "*.rep")
+            file = file.Replace("\/", "\").Replace("/", "\")
             Dim item As New ListViewItem
             item.Text = file.Replace(path, "").Replace("\", "")
             item.ImageIndex = 1
@@ -696,6 +701,11 @@ Public Class frmMain
 #End Region
 
     Private Sub mnuHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
-        Process.Start("http://help.example/help.htm")
+        Try
+            Process.Start("http://help.example/help.htm")
+        Catch ex As System.ComponentModel.Win32Exception
+            ' Mono's shell start hands no web address on: xdg-open gives it to the browser.
+            Process.Start("xdg-open", "http://help.example/help.htm")
+        End Try
     End Sub
 End Class
