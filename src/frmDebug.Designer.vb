@@ -45,6 +45,7 @@ Partial Public Class frmDebug
         Me.txtException.ScrollBars = System.Windows.Forms.ScrollBars.Both
         Me.txtException.Size = New System.Drawing.Size(416, 200)
         Me.txtException.TabIndex = 1
+        Me.txtException.TabStop = False
         Me.txtException.WordWrap = False
         '
         'btnClose

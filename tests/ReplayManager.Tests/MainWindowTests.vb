@@ -25,6 +25,15 @@ Public Class MainWindowTests
         f.brwFolder.SelectedPath = Path.Combine(Replays, "Sub")
         Answering(Sub() Raise(f.ToolBar1, "OnButtonClick", New ToolBarButtonClickEventArgs(f.ToolBarButton2)), Sub(d) d.Close())
         Assert.Equal({"inner.rep"}, Names(f.lstManager))
+
+        ' An empty folder is the drive list, and a drive opens like a folder.
+        f.brwFolder.SelectedPath = ""
+        Answering(Sub() Raise(f.ToolBar1, "OnButtonClick", New ToolBarButtonClickEventArgs(f.ToolBarButton2)), Sub(d) d.Close())
+        Assert.Equal("Root", f.StatusBar1.Panels(0).Text)
+        Assert.Equal(Environment.GetLogicalDrives, Names(f.lstManager))
+        SelectItem(f.lstManager, Environment.GetLogicalDrives(0))
+        Raise(f.lstManager, "OnDoubleClick", EventArgs.Empty)
+        Assert.Contains("tmp", Names(f.lstManager))
         CloseMain(f)
     End Sub
 
