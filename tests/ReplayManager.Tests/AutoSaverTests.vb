@@ -7,12 +7,14 @@ Public Class AutoSaverTests
         Dim saved As String = Path.Combine(Replays, "Alice vs Bob on tournament desert.rep")
         f.MenuItem4.PerformClick()
         Assert.Equal("Active", f.StatusBar1.Panels(2).Text)
+        Assert.EndsWith("Autosaver: Active", f.notify.Text)
         ' The game moves its finished replay in.
         File.Move(WriteReplay(game, Human("Alice", 2, -1), Human("Bob", 4, -1)), Path.Combine(Replays, "00000000.rep"))
         Assert.True(WaitFor(Function() File.Exists(saved)))
 
         f.MenuItem5.PerformClick()
         Assert.Equal("Inactive", f.StatusBar1.Panels(2).Text)
+        Assert.EndsWith("Autosaver: Inactive", f.notify.Text)
         File.Delete(saved)
         File.Delete(Path.Combine(Replays, "00000000.rep"))
         File.Move(WriteReplay(game, Human("Alice", 2, -1), Human("Bob", 4, -1)), Path.Combine(Replays, "00000000.rep"))
