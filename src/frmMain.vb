@@ -133,20 +133,20 @@ Public Class frmMain
             MsgBox("The selected file doesn't exist", MsgBoxStyle.Critical)
             Exit Sub
         End If
-        Dim replay As New ReplayFile(Filename)
-        lblRmapname.Text = replay.MapName
-        lblRstartbalance.Text = replay.StartBalance & "$"
-        lblRversion.Text = replay.ReplayVersion
-        ' Versions below "1.0" are labelled as aceton replays. All others are labelled as
-        ' original.
-        If replay.ReplayVersion < "1.0" Then
-            lblRaceton.Text = "Probably aceton replay"
-        Else
-            lblRaceton.Text = "Original zero hour replay"
-        End If
-        Dim count As Integer = 0
-
         Try
+            Dim replay As New ReplayFile(Filename)
+            lblRmapname.Text = replay.MapName
+            lblRstartbalance.Text = replay.StartBalance & "$"
+            lblRversion.Text = replay.ReplayVersion
+            ' Versions below "1.0" are labelled as aceton replays. All others are labelled as
+            ' original.
+            If replay.ReplayVersion < "1.0" Then
+                lblRaceton.Text = "Probably aceton replay"
+            Else
+                lblRaceton.Text = "Original zero hour replay"
+            End If
+            Dim count As Integer = 0
+
             lstPlayers.Items.Clear()
             Dim P As ReplayFile.Player
             For Each P In replay.Players
@@ -186,8 +186,9 @@ Public Class frmMain
             ' matching .jpg, the placeholder image is shown.
             If System.IO.Directory.Exists(Application.StartupPath & "\maps\") Then
                 If System.IO.File.Exists(Application.StartupPath & "\maps\" & replay.MapName & ".jpg") Then
-                    ' Read through a stream: Mono's Bitmap(path) does not map "\" in paths.
-                    imgMap.Image = New System.Drawing.Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(Application.StartupPath & "\maps\" & replay.MapName & ".jpg")))
+                    ' Read through a stream: Mono's Bitmap(path) does not map "\" in paths. Image.FromStream
+                    ' refuses bytes that are no picture, so the previous picture stays.
+                    imgMap.Image = System.Drawing.Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(Application.StartupPath & "\maps\" & replay.MapName & ".jpg")))
                 Else
                     imgMap.Image = Me.imgtmp.Image
                 End If

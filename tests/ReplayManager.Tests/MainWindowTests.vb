@@ -162,6 +162,7 @@ Public Class MainWindowTests
     Public Sub Map_picture_and_error_details()
         Reset()
         WriteReplay(Path.Combine(Replays, "a.rep"), Human("Alice", 2, -1))
+        File.WriteAllText(Path.Combine(Replays, "junk.rep"), "not a replay")
         Dim maps As String = Path.Combine(Application.StartupPath, "maps")
         Dim made As Boolean = Not Directory.Exists(maps)
         Directory.CreateDirectory(maps)
@@ -181,6 +182,12 @@ Public Class MainWindowTests
             Assert.Contains("Exception", details.txtException.Text)
             details.btnClose.PerformClick()
             Assert.True(details.IsDisposed)
+            ' The picture shown before the corrupt one stays.
+            Assert.Equal(20, f.imgMap.Image.Width)
+
+            f.lstManager.SelectedItems(0).Selected = False
+            SelectItem(f.lstManager, "junk.rep")
+            Assert.Contains("InvalidDataException", f.OwnedForms.OfType(Of frmDebug).Single.txtException.Text)
             CloseMain(f)
         Finally
             File.Delete(map)
