@@ -8,7 +8,11 @@ Public Class ReplayAutoSaver
     Dim sys As New ReplaySystem
 
     Shadows _running As Boolean = False
-    Public ReadOnly running As Boolean = _running
+    Public ReadOnly Property running() As Boolean
+        Get
+            Return _running
+        End Get
+    End Property
 
     ''' <summary>
     ''' Watches only that exact file name, and sends both Created and Changed to the same handler,

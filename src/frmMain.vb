@@ -105,9 +105,16 @@ Public Class frmMain
                 mnuList.RadioCheck = False
                 mnuDetails.RadioCheck = False
         End Select
+        ' The game's replay path, or "" when it cannot be read: the autosaver, which watches it,
+        ' then stays inactive, and with no saved default folder the drive list is shown.
+        Dim replayPath As String = ""
+        Try
+            replayPath = Me.sys.ReplayPath
+        Catch
+        End Try
         ' Autostart is stored as text. "true", "True" and "False" all convert to Boolean.
         Me.mnuAutosave.Checked = GetSetting("ReplayManager", "Autosaver", "Autostart", "true")
-        If GetSetting("ReplayManager", "Autosaver", "Autostart", "true") Then
+        If GetSetting("ReplayManager", "Autosaver", "Autostart", "true") AndAlso replayPath <> "" Then
             Me.saver.Start()
             ' Status bar panels are 0 path, 1 replay count, 2 autosaver state.
             StatusBar1.Panels(2).Text = "Active"
@@ -118,7 +125,7 @@ Public Class frmMain
             notify.Text = Application.ProductName + " (" + Application.ProductVersion + ")" + Chr(13) + Chr(10) + "Autosaver: Inactive"
         End If
         ' The saved default folder is used, or the game replay path when none is saved.
-        Me.Navigate(GetSetting("ReplayManager", "FolderView", "DefaultFolder", Me.sys.ReplayPath))
+        Me.Navigate(GetSetting("ReplayManager", "FolderView", "DefaultFolder", replayPath))
     End Sub
     Private Sub mnuConfigurations_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConfigurations.Click
         Dim a As New frmConfiguration
@@ -289,10 +296,10 @@ Public Class frmMain
             Else
                 Dim count As Integer = 0
                 Dim deel As String
-                ' Starts one short of the end so a trailing "\" is skipped. Mid is 1-based, so
-                ' when char i-1 is "\" the first i-1 chars are kept. Example: "C:\Games\" (9
-                ' chars) stops at i = 4 and gives "C:\".
-                For i As Integer = Len(CurrentFolder) - 1 To 1 Step -1
+                ' Char i-1 is tested, so the last char, a trailing "\" included, is skipped. Mid is
+                ' 1-based, so when char i-1 is "\" the first i-1 chars are kept. Example:
+                ' "C:\Games\" (9 chars) stops at i = 4 and gives "C:\".
+                For i As Integer = Len(CurrentFolder) To 1 Step -1
                     If Mid(CurrentFolder, i - 1, 1) = "\" Then
                         deel = CurrentFolder.Substring(0, i - 1)
                         Exit For
@@ -308,7 +315,9 @@ Public Class frmMain
     ''' </summary>
     Public Sub StartLoadingInformation()
         Dim a As New Threading.Thread(AddressOf ReadInformation)
-        threads.Add(a)
+        SyncLock threads
+            threads.Add(a)
+        End SyncLock
         a.Priority = ThreadPriority.BelowNormal
         a.Start()
     End Sub
@@ -318,28 +327,35 @@ Public Class frmMain
             Dim replay As ReplayFile
             replay = New ReplayFile
             Dim pos() As String = Nothing
-            Application.DoEvents()
-            For Each item As ListViewItem In Me.lstManager.Items
+            ' The list belongs to the window's thread: this thread goes through a copy of its items
+            ' made there, and fills each item there through Invoke.
+            For Each item As ListViewItem In CType(Me.Invoke(New Func(Of ArrayList)(Function() New ArrayList(Me.lstManager.Items))), ArrayList)
                 If item.ImageIndex = 1 Then
-                    Application.DoEvents()
                     pos = CStr(item.Tag).Split("*".ToCharArray)
-                    replay.open(pos(1))
-                    Application.DoEvents()
+                    Try
+                        replay.open(pos(1))
+                    Catch ex As Exception
+                        ' An unreadable replay gets no details. The replays after it still do.
+                        Continue For
+                    End Try
                     ' The appended subitems fill the Player count, Map name and Version columns,
                     ' in that order.
-                    item.SubItems.Add(replay.PlayerCount)
-                    Application.DoEvents()
-                    item.SubItems.Add(replay.MapName)
-                    Application.DoEvents()
-                    item.SubItems.Add(replay.ReplayVersion)
-                    Application.DoEvents()
+                    Me.Invoke(New MethodInvoker(Sub()
+                                                    item.SubItems.Add(replay.PlayerCount)
+                                                    item.SubItems.Add(replay.MapName)
+                                                    item.SubItems.Add(replay.ReplayVersion)
+                                                End Sub))
                 End If
-                Application.DoEvents()
             Next
         Catch : End Try
-        ' This aborts every live loader in the list, including the current thread, which ends
-        ' here. Any later code in this method would not run.
-        For Each runningThread As Threading.Thread In threads
+        ' Loaders are listed in start order. This aborts the older live loaders, whose listing is
+        ' gone, and then the current thread, which ends here: the newer loaders after it go on.
+        ' The list is copied under its lock, as the window's thread adds to it.
+        Dim loaders() As Object
+        SyncLock threads
+            loaders = threads.ToArray
+        End SyncLock
+        For Each runningThread As Threading.Thread In loaders
             If runningThread.IsAlive = True Then
                 runningThread.Abort()
             End If
@@ -519,14 +535,13 @@ Public Class frmMain
 
             Else
                 Dim xData() As String, yData() As String
-                xData = CType(CType(x, ListViewItem).Tag, String).Split(",".ToCharArray)
-                yData = CType(CType(y, ListViewItem).Tag, String).Split(",".ToCharArray)
+                xData = CType(CType(x, ListViewItem).Tag, String).Split("*".ToCharArray)
+                yData = CType(CType(y, ListViewItem).Tag, String).Split("*".ToCharArray)
 
 
-                ' Tags contain no ",", so xData(0) is the whole "<index>*<path>" tag. The index
-                ' compares as text, so "10*..." sorts before "2*..." and load order holds only
-                ' below ten items.
-                Return String.Compare(xData(0), yData(0))
+                ' Tags are "<index>*<path>", so xData(0) is the index. It compares as a number, so
+                ' the listing order comes back at any length.
+                Return CInt(xData(0)).CompareTo(CInt(yData(0)))
             End If
         End Function
     End Class

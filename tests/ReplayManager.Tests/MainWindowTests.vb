@@ -44,11 +44,17 @@ Public Class MainWindowTests
         Dim f As frmMain = ShowMain()
         f.mnuList.PerformClick()
         Assert.Equal(View.List, f.lstManager.View)
-        Raise(f.ToolBar1, "OnButtonClick", New ToolBarButtonClickEventArgs(f.ToolBarButton4))
-        Assert.Equal(View.Details, f.lstManager.View)
-        Dim item As ListViewItem = f.lstManager.Items(0)
-        Assert.True(WaitFor(Function() item.SubItems.Count = 4))
-        Assert.Equal({"a.rep", "2", "tournament desert", "1.04"}, item.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
+        ' The loader thread must leave the list to the window's thread.
+        Control.CheckForIllegalCrossThreadCalls = True
+        Try
+            Raise(f.ToolBar1, "OnButtonClick", New ToolBarButtonClickEventArgs(f.ToolBarButton4))
+            Assert.Equal(View.Details, f.lstManager.View)
+            Dim item As ListViewItem = f.lstManager.Items(0)
+            Assert.True(WaitFor(Function() item.SubItems.Count = 4))
+            Assert.Equal({"a.rep", "2", "tournament desert", "1.04"}, item.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
+        Finally
+            Control.CheckForIllegalCrossThreadCalls = False
+        End Try
         CloseMain(f)
     End Sub
 
@@ -223,6 +229,15 @@ Public Class MainWindowTests
         Assert.Equal({"a.rep"}, Names(f.lstManager))
         Assert.Equal("Active", f.StatusBar1.Panels(2).Text)
         CloseMain(f)
+
+        ' Without the game the start warns once, leaves the autosaver off and lists the drives.
+        Reset(firstRun:=True)
+        WithoutGame(Sub()
+                        Assert.Equal({"error in retrieving Zero Hour Replay path, are you sure that it is installed"}, Answering(Sub() f = ShowMain()))
+                        Assert.Equal("Inactive", f.StatusBar1.Panels(2).Text)
+                        Assert.Equal("Root", f.StatusBar1.Panels(0).Text)
+                        CloseMain(f)
+                    End Sub)
     End Sub
 
     <Fact>

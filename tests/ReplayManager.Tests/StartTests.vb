@@ -38,20 +38,7 @@ Public Class StartTests
     <Fact>
     Public Sub ReplayPath_needs_the_game_registration()
         Reset()
-        Const GameKey As String = "SOFTWARE\Electronic Arts\EA Games\Command and Conquer Generals Zero Hour"
-        Dim key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(GameKey)
-        Dim values = key.GetValueNames.ToDictionary(Function(n) n, Function(n) key.GetValue(n))
-        key.Close()
-        Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(GameKey)
-        Try
-            Assert.ThrowsAny(Of Exception)(Function() New ReplaySystem().ReplayPath)
-        Finally
-            key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(GameKey)
-            For Each v In values
-                key.SetValue(v.Key, v.Value)
-            Next
-            key.Close()
-        End Try
+        WithoutGame(Sub() Assert.ThrowsAny(Of Exception)(Function() New ReplaySystem().ReplayPath))
         Assert.Equal(Replays, New ReplaySystem().ReplayPath)
     End Sub
 End Class

@@ -45,6 +45,24 @@ Friend Module TestHelper
     ''' Writes a replay in the game's layout. A slot is "H" name,address,port,flags,color,faction,
     ''' position,team; "C" difficulty,color,faction,position,team; "O" or "X".
     ''' </summary>
+    ' Runs action with the game's registration removed, as on a machine without the game.
+    Public Sub WithoutGame(ByVal action As Action)
+        Const GameKey As String = "SOFTWARE\Electronic Arts\EA Games\Command and Conquer Generals Zero Hour"
+        Dim key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(GameKey)
+        Dim values = key.GetValueNames.ToDictionary(Function(n) n, Function(n) key.GetValue(n))
+        key.Close()
+        Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(GameKey)
+        Try
+            action()
+        Finally
+            key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(GameKey)
+            For Each v In values
+                key.SetValue(v.Key, v.Value)
+            Next
+            key.Close()
+        End Try
+    End Sub
+
     Public Function WriteReplay(ByVal file As String, ByVal ParamArray slots() As String) As String
         Dim data As New MemoryStream
         Dim w As New BinaryWriter(data)
