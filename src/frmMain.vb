@@ -364,7 +364,7 @@ Public Class frmMain
 #End Region
 
 #Region " View changing "
-    Private Sub mnuMargeicons_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLargeicons.Click
+    Private Sub mnuLargeicons_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLargeicons.Click
         Me.lstManager.View = View.LargeIcon
     End Sub
     Private Sub mnuSmallicons_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSmallicons.Click
