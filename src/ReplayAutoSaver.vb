@@ -81,19 +81,19 @@ Public Class ReplayAutoSaver
 
         ' Counts players per TeamNumber key. A key that is not listed here is added with a count
         ' of 1, because CInt(Nothing) is 0, and the team loop below never reads it.
-        Dim N2 As New Hashtable
-        N2.Add("Team 0", 0)
-        N2.Add("Team 1", 0)
-        N2.Add("Team 2", 0)
-        N2.Add("Team 3", 0)
-        N2.Add("Team 4", 0)
-        N2.Add("Team 5", 0)
-        N2.Add("Team 6", 0)
-        N2.Add("Team 7", 0)
-        N2.Add("Random", 0)
+        Dim playersPerTeam As New Hashtable
+        playersPerTeam.Add("Team 0", 0)
+        playersPerTeam.Add("Team 1", 0)
+        playersPerTeam.Add("Team 2", 0)
+        playersPerTeam.Add("Team 3", 0)
+        playersPerTeam.Add("Team 4", 0)
+        playersPerTeam.Add("Team 5", 0)
+        playersPerTeam.Add("Team 6", 0)
+        playersPerTeam.Add("Team 7", 0)
+        playersPerTeam.Add("Random", 0)
 
         For Each pl As ReplayFile.Player In replay.Players
-            N2(pl.TeamNumber) = CInt(N2(pl.TeamNumber)) + 1
+            playersPerTeam(pl.TeamNumber) = CInt(playersPerTeam(pl.TeamNumber)) + 1
         Next
 
         Dim teamcount As Integer = 0
@@ -102,10 +102,10 @@ Public Class ReplayAutoSaver
         ' players on Team 1 and Team 3 with no random player, team is 1"3" and teamcount is 2. Any
         ' random player makes every empty slot count too, so teamcount becomes 8.
         For i As Integer = 0 To 7
-            If CInt(N2("Team " & CStr(i))) > 0 Then
+            If CInt(playersPerTeam("Team " & CStr(i))) > 0 Then
                 teamcount += 1
                 team &= CStr(i) & Chr(34)
-            ElseIf CInt(N2("Random")) > 0 Then
+            ElseIf CInt(playersPerTeam("Random")) > 0 Then
                 ' if there is a random player in the replay deal with him
                 teamcount += 1
                 team &= CStr(i) & Chr(34)
@@ -116,7 +116,7 @@ Public Class ReplayAutoSaver
         ' Two random players give a teamcount of 8, so this case has to be tested before the
         ' teamcount = 2 branches. Both players match the Random test and are numbered in list
         ' order.
-        If replay.PlayerCount = 2 And CInt(N2("Random")) = 2 Then
+        If replay.PlayerCount = 2 And CInt(playersPerTeam("Random")) = 2 Then
             format = GetSetting("ReplayManager", "Autosaver", "1", "%player1 vs %player2 on %map")
             Dim cp As Single = 1
             Dim names() As String = team.Split(Chr(34))
