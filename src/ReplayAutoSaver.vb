@@ -4,10 +4,10 @@ Imports System.IO
 ''' new one under a name built from a format string stored in the registry.
 ''' </summary>
 Public Class ReplayAutoSaver
-    Shadows fsObserve As System.IO.FileSystemWatcher
+    Private fsObserve As System.IO.FileSystemWatcher
     Dim sys As New ReplaySystem
 
-    Shadows _running As Boolean = False
+    Private _running As Boolean = False
     Public ReadOnly Property running() As Boolean
         Get
             Return _running
