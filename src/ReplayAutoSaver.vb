@@ -20,7 +20,6 @@ Public Class ReplayAutoSaver
     ''' </summary>
     Sub Start()
         _running = True
-        Dim sys As New ReplaySystem
         fsObserve = New System.IO.FileSystemWatcher
         fsObserve.Path = sys.ReplayPath
         fsObserve.Filter = "00000000.rep"
