@@ -123,8 +123,8 @@ Public Class ReplayAutoSaver
                 If pl.TeamNumber = "Team " & names(0) Or pl.TeamNumber = "Random" Then
                     format = format.Replace("%player" & CStr(cp), pl.Name)
                     format = format.Replace("%p" & CStr(cp), pl.Name)
-                    format = format.Replace("%faction" & CStr(cp), CStr(pl.Faction.ToString))
-                    format = format.Replace("%f" & CStr(cp), CStr(pl.Faction.ToString))
+                    format = format.Replace("%faction" & CStr(cp), pl.Faction.ToString)
+                    format = format.Replace("%f" & CStr(cp), pl.Faction.ToString)
                     format = format.Replace("%playerid" & CStr(cp), pl.PlayerID)
                     format = format.Replace("%pid" & CStr(cp), pl.PlayerID)
                     cp += 1
@@ -140,8 +140,8 @@ Public Class ReplayAutoSaver
                 If pl.TeamNumber = "Team " & names(0) Or pl.TeamNumber = "Random" Then
                     format = format.Replace("%player" & CStr(cp), pl.Name)
                     format = format.Replace("%p" & CStr(cp), pl.Name)
-                    format = format.Replace("%faction" & CStr(cp), CStr(pl.Faction.ToString))
-                    format = format.Replace("%f" & CStr(cp), CStr(pl.Faction.ToString))
+                    format = format.Replace("%faction" & CStr(cp), pl.Faction.ToString)
+                    format = format.Replace("%f" & CStr(cp), pl.Faction.ToString)
                     format = format.Replace("%playerid" & CStr(cp), pl.PlayerID)
                     format = format.Replace("%pid" & CStr(cp), pl.PlayerID)
                     cp += 1
@@ -151,8 +151,8 @@ Public Class ReplayAutoSaver
                 If pl.TeamNumber = "Team " & names(1) Then
                     format = format.Replace("%player" & CStr(cp), pl.Name)
                     format = format.Replace("%p" & CStr(cp), pl.Name)
-                    format = format.Replace("%faction" & CStr(cp), CStr(pl.Faction.ToString))
-                    format = format.Replace("%f" & CStr(cp), CStr(pl.Faction.ToString))
+                    format = format.Replace("%faction" & CStr(cp), pl.Faction.ToString)
+                    format = format.Replace("%f" & CStr(cp), pl.Faction.ToString)
                     format = format.Replace("%playerid" & CStr(cp), pl.PlayerID)
                     format = format.Replace("%pid" & CStr(cp), pl.PlayerID)
                     cp += 1
@@ -168,8 +168,8 @@ Public Class ReplayAutoSaver
                 If pl.TeamNumber = "Team " & names(0) Or pl.TeamNumber = "Random" Then
                     format = format.Replace("%player" & CStr(cp), pl.Name)
                     format = format.Replace("%p" & CStr(cp), pl.Name)
-                    format = format.Replace("%faction" & CStr(cp), CStr(pl.Faction.ToString))
-                    format = format.Replace("%f" & CStr(cp), CStr(pl.Faction.ToString))
+                    format = format.Replace("%faction" & CStr(cp), pl.Faction.ToString)
+                    format = format.Replace("%f" & CStr(cp), pl.Faction.ToString)
                     format = format.Replace("%playerid" & CStr(cp), pl.PlayerID)
                     format = format.Replace("%pid" & CStr(cp), pl.PlayerID)
                     cp += 1
@@ -179,8 +179,8 @@ Public Class ReplayAutoSaver
                 If pl.TeamNumber = "Team " & names(1) Or pl.TeamNumber = "Random" Then
                     format = format.Replace("%player" & CStr(cp), pl.Name)
                     format = format.Replace("%p" & CStr(cp), pl.Name)
-                    format = format.Replace("%faction" & CStr(cp), CStr(pl.Faction.ToString))
-                    format = format.Replace("%f" & CStr(cp), CStr(pl.Faction.ToString))
+                    format = format.Replace("%faction" & CStr(cp), pl.Faction.ToString)
+                    format = format.Replace("%f" & CStr(cp), pl.Faction.ToString)
                     format = format.Replace("%playerid" & CStr(cp), pl.PlayerID)
                     format = format.Replace("%pid" & CStr(cp), pl.PlayerID)
                     cp += 1
@@ -194,8 +194,8 @@ Public Class ReplayAutoSaver
                 If pl.TeamNumber = "Team " & names(0) Or pl.TeamNumber = "Random" Then
                     format = format.Replace("%player" & CStr(cp), pl.Name)
                     format = format.Replace("%p" & CStr(cp), pl.Name)
-                    format = format.Replace("%faction" & CStr(cp), CStr(pl.Faction.ToString))
-                    format = format.Replace("%f" & CStr(cp), CStr(pl.Faction.ToString))
+                    format = format.Replace("%faction" & CStr(cp), pl.Faction.ToString)
+                    format = format.Replace("%f" & CStr(cp), pl.Faction.ToString)
                     format = format.Replace("%playerid" & CStr(cp), pl.PlayerID)
                     format = format.Replace("%pid" & CStr(cp), pl.PlayerID)
                     cp += 1
@@ -205,8 +205,8 @@ Public Class ReplayAutoSaver
                 If pl.TeamNumber = "Team " & names(1) Or pl.TeamNumber = "Random" Then
                     format = format.Replace("%player" & CStr(cp), pl.Name)
                     format = format.Replace("%p" & CStr(cp), pl.Name)
-                    format = format.Replace("%faction" & CStr(cp), CStr(pl.Faction.ToString))
-                    format = format.Replace("%f" & CStr(cp), CStr(pl.Faction.ToString))
+                    format = format.Replace("%faction" & CStr(cp), pl.Faction.ToString)
+                    format = format.Replace("%f" & CStr(cp), pl.Faction.ToString)
                     format = format.Replace("%playerid" & CStr(cp), pl.PlayerID)
                     format = format.Replace("%pid" & CStr(cp), pl.PlayerID)
                     cp += 1
@@ -220,8 +220,8 @@ Public Class ReplayAutoSaver
                 If pl.TeamNumber = "Team " & names(0) Or pl.TeamNumber = "Random" Then
                     format = format.Replace("%player" & CStr(cp), pl.Name)
                     format = format.Replace("%p" & CStr(cp), pl.Name)
-                    format = format.Replace("%faction" & CStr(cp), CStr(pl.Faction.ToString))
-                    format = format.Replace("%f" & CStr(cp), CStr(pl.Faction.ToString))
+                    format = format.Replace("%faction" & CStr(cp), pl.Faction.ToString)
+                    format = format.Replace("%f" & CStr(cp), pl.Faction.ToString)
                     format = format.Replace("%playerid" & CStr(cp), pl.PlayerID)
                     format = format.Replace("%pid" & CStr(cp), pl.PlayerID)
                     cp += 1
@@ -231,8 +231,8 @@ Public Class ReplayAutoSaver
                 If pl.TeamNumber = "Team " & names(1) Or pl.TeamNumber = "Random" Then
                     format = format.Replace("%player" & CStr(cp), pl.Name)
                     format = format.Replace("%p" & CStr(cp), pl.Name)
-                    format = format.Replace("%faction" & CStr(cp), CStr(pl.Faction.ToString))
-                    format = format.Replace("%f" & CStr(cp), CStr(pl.Faction.ToString))
+                    format = format.Replace("%faction" & CStr(cp), pl.Faction.ToString)
+                    format = format.Replace("%f" & CStr(cp), pl.Faction.ToString)
                     format = format.Replace("%playerid" & CStr(cp), pl.PlayerID)
                     format = format.Replace("%pid" & CStr(cp), pl.PlayerID)
                     cp += 1
@@ -247,8 +247,8 @@ Public Class ReplayAutoSaver
             For Each pl As ReplayFile.Player In replay.Players
                 format = format.Replace("%player" & CStr(cp), pl.Name)
                 format = format.Replace("%p" & CStr(cp), pl.Name)
-                format = format.Replace("%faction" & CStr(cp), CStr(pl.Faction.ToString))
-                format = format.Replace("%f" & CStr(cp), CStr(pl.Faction.ToString))
+                format = format.Replace("%faction" & CStr(cp), pl.Faction.ToString)
+                format = format.Replace("%f" & CStr(cp), pl.Faction.ToString)
                 format = format.Replace("%playerid" & CStr(cp), pl.PlayerID)
                 format = format.Replace("%pid" & CStr(cp), pl.PlayerID)
                 cp += 1

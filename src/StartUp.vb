@@ -11,7 +11,7 @@ Module StartUp
         ElseIf FindArgument().Length > 5 Then
             ' Only the text before the first colon is checked. Remove(0, 6) strips the
             ' six-character "-view:" or "-open:" prefix.
-            Dim param() As String = FindArgument().Split(Convert.ToChar(":"))
+            Dim param() As String = FindArgument().Split(":"c)
             ' handle the file
             If param(0) = "-view" Then
                 Application.EnableVisualStyles()
