@@ -103,11 +103,11 @@ Public Class ReplayAutoSaver
         For i As Integer = 0 To 7
             If CInt(playersPerTeam("Team " & CStr(i))) > 0 Then
                 teamcount += 1
-                team &= CStr(i) & Chr(34)
+                team &= CStr(i) & ControlChars.Quote
             ElseIf CInt(playersPerTeam("Random")) > 0 Then
                 ' if there is a random player in the replay deal with him
                 teamcount += 1
-                team &= CStr(i) & Chr(34)
+                team &= CStr(i) & ControlChars.Quote
             End If
         Next
 
@@ -118,7 +118,7 @@ Public Class ReplayAutoSaver
         If replay.PlayerCount = 2 And CInt(playersPerTeam("Random")) = 2 Then
             format = GetSetting("ReplayManager", "Autosaver", "1", "%player1 vs %player2 on %map")
             Dim cp As Single = 1
-            Dim names() As String = team.Split(Chr(34))
+            Dim names() As String = team.Split(ControlChars.Quote)
             For Each pl As ReplayFile.Player In replay.Players
                 If pl.TeamNumber = "Team " & names(0) Or pl.TeamNumber = "Random" Then
                     format = format.Replace("%player" & CStr(cp), pl.Name)
@@ -133,7 +133,7 @@ Public Class ReplayAutoSaver
         ElseIf replay.PlayerCount = 2 And teamcount = 2 Then
             format = GetSetting("ReplayManager", "Autosaver", "1", "%player1 vs %player2 on %map")
             Dim cp As Single = 1
-            Dim names() As String = team.Split(Chr(34))
+            Dim names() As String = team.Split(ControlChars.Quote)
             For Each pl As ReplayFile.Player In replay.Players
                 ' Players of the lower-numbered team are numbered first, then those of the other
                 ' team.
@@ -163,7 +163,7 @@ Public Class ReplayAutoSaver
             ' call falls back to the default shown when its key is not set.
             format = GetSetting("ReplayManager", "Autosaver", "2", "%p1 and %p2 vs %p3 and %p4 on %map")
             Dim cp As Single = 1
-            Dim names() As String = team.Split(Chr(34))
+            Dim names() As String = team.Split(ControlChars.Quote)
             For Each pl As ReplayFile.Player In replay.Players
                 If pl.TeamNumber = "Team " & names(0) Or pl.TeamNumber = "Random" Then
                     format = format.Replace("%player" & CStr(cp), pl.Name)
@@ -189,7 +189,7 @@ Public Class ReplayAutoSaver
         ElseIf replay.PlayerCount = 6 And teamcount = 2 Then
             format = GetSetting("ReplayManager", "Autosaver", "3", "%p1, %p2 and %p3 vs %p4, %p5 and %p6")
             Dim cp As Single = 1
-            Dim names() As String = team.Split(Chr(34))
+            Dim names() As String = team.Split(ControlChars.Quote)
             For Each pl As ReplayFile.Player In replay.Players
                 If pl.TeamNumber = "Team " & names(0) Or pl.TeamNumber = "Random" Then
                     format = format.Replace("%player" & CStr(cp), pl.Name)
@@ -215,7 +215,7 @@ Public Class ReplayAutoSaver
         ElseIf replay.PlayerCount = 8 And teamcount = 2 Then
             format = GetSetting("ReplayManager", "Autosaver", "4", "%p1, %p2, %p3 and %p4 vs %p5, %p6, %p7 and %p8")
             Dim cp As Single = 1
-            Dim names() As String = team.Split(Chr(34))
+            Dim names() As String = team.Split(ControlChars.Quote)
             For Each pl As ReplayFile.Player In replay.Players
                 If pl.TeamNumber = "Team " & names(0) Or pl.TeamNumber = "Random" Then
                     format = format.Replace("%player" & CStr(cp), pl.Name)
@@ -270,7 +270,7 @@ Public Class ReplayAutoSaver
         format = format.Replace(":", "-")
         format = format.Replace("*", "-")
         format = format.Replace("?", "-")
-        format = format.Replace(Chr(34), "-")
+        format = format.Replace(ControlChars.Quote, "-")
         format = format.Replace("<", "-")
         format = format.Replace(">", "-")
         format = format.Replace("|", "-")

@@ -118,11 +118,11 @@ Public Class frmMain
             Me.saver.Start()
             ' Status bar panels are 0 path, 1 replay count, 2 autosaver state.
             StatusBar1.Panels(2).Text = "Active"
-            notify.Text = Application.ProductName + " (" + Application.ProductVersion + ")" + Chr(13) + Chr(10) + "Autosaver: Active"
+            notify.Text = Application.ProductName + " (" + Application.ProductVersion + ")" + ControlChars.CrLf + "Autosaver: Active"
         Else
             Me.saver.Stop()
             StatusBar1.Panels(2).Text = "Inactive"
-            notify.Text = Application.ProductName + " (" + Application.ProductVersion + ")" + Chr(13) + Chr(10) + "Autosaver: Inactive"
+            notify.Text = Application.ProductName + " (" + Application.ProductVersion + ")" + ControlChars.CrLf + "Autosaver: Inactive"
         End If
         ' The saved default folder is used, or the game replay path when none is saved.
         Me.Navigate(GetSetting("ReplayManager", "FolderView", "DefaultFolder", replayPath))
@@ -577,13 +577,13 @@ Public Class frmMain
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         Me.saver.Start()
         StatusBar1.Panels(2).Text = "Active"
-        notify.Text = Application.ProductName + " (" + Application.ProductVersion + ")" + Chr(13) + Chr(10) + "Autosaver: Active"
+        notify.Text = Application.ProductName + " (" + Application.ProductVersion + ")" + ControlChars.CrLf + "Autosaver: Active"
     End Sub
 
     Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
         Me.saver.Stop()
         StatusBar1.Panels(2).Text = "Inactive"
-        notify.Text = Application.ProductName + " (" + Application.ProductVersion + ")" + Chr(13) + Chr(10) + "Autosaver: Inactive"
+        notify.Text = Application.ProductName + " (" + Application.ProductVersion + ")" + ControlChars.CrLf + "Autosaver: Inactive"
     End Sub
 
     Private Sub mnuAutosave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAutosave.Click
@@ -594,11 +594,11 @@ Public Class frmMain
         If CBool(GetSetting("ReplayManager", "Autosaver", "Autostart", "true")) Then
             Me.saver.Start()
             StatusBar1.Panels(2).Text = "Active"
-            notify.Text = Application.ProductName + " (" + Application.ProductVersion + ")" + Chr(13) + Chr(10) + "Autosaver: Active"
+            notify.Text = Application.ProductName + " (" + Application.ProductVersion + ")" + ControlChars.CrLf + "Autosaver: Active"
         Else
             Me.saver.Stop()
             StatusBar1.Panels(2).Text = "Inactive"
-            notify.Text = Application.ProductName + " (" + Application.ProductVersion + ")" + Chr(13) + Chr(10) + "Autosaver: Inactive"
+            notify.Text = Application.ProductName + " (" + Application.ProductVersion + ")" + ControlChars.CrLf + "Autosaver: Inactive"
         End If
         Me.mnuAutosave.Checked = CBool(GetSetting("ReplayManager", "Autosaver", "Autostart", "true"))
     End Sub
