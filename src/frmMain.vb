@@ -294,7 +294,6 @@ Public Class frmMain
             If arr.Length = 2 Then
                 Me.Navigate("Root")
             Else
-                Dim count As Integer = 0
                 Dim deel As String
                 ' Char i-1 is tested, so the last char, a trailing "\" included, is skipped. Mid is
                 ' 1-based, so when char i-1 is "\" the first i-1 chars are kept. Example:
@@ -671,8 +670,6 @@ Public Class frmMain
         If lstManager.SelectedItems.Count < 1 Then Exit Sub
         If Me.lstManager.SelectedItems(0).ImageIndex = 1 Then
             Dim pos() As String = CStr(lstManager.SelectedItems(0).Tag).Split("*".ToCharArray)
-            Dim folder As String
-            folder = Mid(pos(1), 1, pos(1).LastIndexOf("\") + 1)
             Try
                 IO.File.Delete(pos(1))
             Catch ex As Exception
